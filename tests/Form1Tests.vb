@@ -19,11 +19,10 @@ Public Class Form1Tests
         IO.File.Delete(domainFile)
     End Sub
 
-    Private Function Open(ParamArray args As String()) As ChangePassword.Form1
+    Private Sub Open(ParamArray args As String())
         GetType(ChangePassword.Form1).GetField("args", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(form, {"ChangePassword.exe"}.Concat(args).ToArray())
         form.Show()
-        Return form
-    End Function
+    End Sub
 
     Private Function Lines() As String()
         Return CType(form.Controls("ListBox1"), ListBox).Items.Cast(Of Object).Select(Function(i) i.ToString()).ToArray()
