@@ -116,7 +116,11 @@ Jump1:
             ListBox1.TopIndex = ListBox1.Items.Count - 1
         End Try
 
+        ' The principal and its domain context hold directory connections; both are released after each click.
+        If usr IsNot Nothing Then usr.Dispose()
+        If PrincContext IsNot Nothing Then PrincContext.Dispose()
         usr = Nothing
+        PrincContext = Nothing
         ' Only the header line at load uses these names. struserDNname and strFQDNdomain are kept
         ' because the next click reuses them.
         strusername = Nothing

@@ -10,11 +10,19 @@ Namespace Global.System.DirectoryServices.AccountManagement
     End Enum
 
     Public Class PrincipalContext
+        Implements IDisposable
+
         Public Sub New(contextType As ContextType, name As String, container As String)
+        End Sub
+
+        ' Holds no connection: the domain file is read and written per call.
+        Public Sub Dispose() Implements IDisposable.Dispose
         End Sub
     End Class
 
     Public Class UserPrincipal
+        Implements IDisposable
+
         ' account name, distinguished name, full name, current password, earlier passwords (newest first)
         Private ReadOnly account As String()
 
@@ -36,6 +44,9 @@ Namespace Global.System.DirectoryServices.AccountManagement
                 Throw New Runtime.InteropServices.COMException("The password does not meet the password policy requirements. (Exception from HRESULT: 0x800708C5)", &H800708C5)
             End If
             SaveAccount(account.Take(4).Concat({newPassword}).Concat(account.Skip(4)).ToArray())
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
         End Sub
 
         ' Minimum length, history (the current password counts as the newest), and the complexity rules.
